@@ -57,6 +57,8 @@ Public Class Form1
         ' Only the argument "a" sets this. It skips the confirmation and ends the process after
         ' the run.
         AutoRun = False
+        ' Mono では幅 0 の Label1 のせいで Button3 が PictureBox1 の下に隠れるため、前面に出す。
+        Button3.BringToFront()
         Me.Text = "U_Filing　ファイル管理システム Ver:101110"
 
         If Command() = "" Then
