@@ -1,0 +1,86 @@
+''' <summary>
+''' フォルダ内のファイル処理: 無人実行、開始ボタン、処理の種類と対象の絞り込み
+''' </summary>
+Public Class MaintenanceTests
+
+    '2 か月にわたる 2 種類の拡張子のファイル
+    Private Shared Function SampleFolder() As String
+        Dim Folder = UFilingProcess.NewFolder()
+        UFilingProcess.MakeFile(Folder, "a.txt", #1/5/2010 3:00:00 PM#)
+        UFilingProcess.MakeFile(Folder, "b.jpg", #1/5/2010 3:00:00 PM#)
+        UFilingProcess.MakeFile(Folder, "c.txt", #1/6/2010 12:30:00 AM#)
+        UFilingProcess.MakeFile(Folder, "d.txt", #2/7/2010 10:00:00 AM#)
+        UFilingProcess.MakeFile(Folder, "e.jpg", #2/7/2010 10:00:00 AM#)
+        Return Folder
+    End Function
+
+    Private Shared Function RunUnattended(ByVal Folder As String, ByVal Fields As String) As String()
+        Using App As New UFilingProcess(Folder & "," & Fields & ",a")
+            Assert.True(App.Proc.WaitForExit(60000), "the unattended run did not end")
+        End Using
+        Return UFilingProcess.Listing(Folder)
+    End Function
+
+    <Fact>
+    Public Sub UnattendedRunMovesIntoMonthFoldersAndEnds()
+        Assert.Equal({"201001/a.txt", "201001/c.txt", "201002/d.txt", "b.jpg", "e.jpg"},
+                     RunUnattended(SampleFolder(), "txt,1,20100228,0,2"))
+    End Sub
+
+    <Fact>
+    Public Sub StartButtonAsksThenMovesIntoDayFolders()
+        Dim Folder = SampleFolder()
+        Using App As New UFilingProcess(Folder & ",txt,1,20100105,0,1,m")
+            App.Click("開始")
+            App.Answer("n")
+            Assert.Equal({"a.txt", "b.jpg", "c.txt", "d.txt", "e.jpg"}, UFilingProcess.Listing(Folder))
+            App.Click("開始")
+            App.Answer("Return")
+            UFilingProcess.WaitUntil(Function() Not File.Exists(Path.Combine(Folder, "a.txt")))
+            Assert.Equal({"20100105/a.txt", "b.jpg", "c.txt", "d.txt", "e.jpg"}, UFilingProcess.Listing(Folder))
+            Assert.False(App.Proc.HasExited)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmptyExtensionTakesEveryFileIntoExtensionFolders()
+        Dim Folder = SampleFolder()
+        UFilingProcess.MakeFile(Folder, "f.html5", #1/5/2010 3:00:00 PM#)
+        Assert.Equal({"html/f.html5", "jpg/b.jpg", "jpg/e.jpg", "txt/a.txt", "txt/c.txt", "txt/d.txt"},
+                     RunUnattended(Folder, ",1,20100228,0,3"))
+    End Sub
+
+    '削除で、日付の種類と比較の方法を確かめる。日付はその日の 23:59:59 として読まれる
+    <Theory>
+    <InlineData("1,20100105,0", "c.txt d.txt")>
+    <InlineData("1,20100105,1", "a.txt")>
+    <InlineData("0,20291231,0", "")>
+    Public Sub DeleteKeepsFilesOutsideTheChosenDay(ByVal DateFields As String, ByVal Kept As String)
+        Dim Folder = UFilingProcess.NewFolder()
+        UFilingProcess.MakeFile(Folder, "a.txt", #1/5/2010 3:00:00 PM#)
+        UFilingProcess.MakeFile(Folder, "b.jpg", #1/5/2010 3:00:00 PM#)
+        UFilingProcess.MakeFile(Folder, "c.txt", #1/6/2010 12:30:00 AM#)
+        '更新日は 2099 年、作成日は今日
+        UFilingProcess.MakeFile(Folder, "d.txt", #1/1/2099#)
+        Dim Expected = ("b.jpg " & Kept).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(Expected.OrderBy(Function(f) f, StringComparer.Ordinal), RunUnattended(Folder, "txt," & DateFields & ",0"))
+    End Sub
+
+    <Theory>
+    <InlineData("a")>
+    <InlineData("m")>
+    Public Sub MissingFolderShowsMessageAndButtonsWorkAgain(ByVal Mode As String)
+        Using App As New UFilingProcess("/tmp/ufiling-missing,txt,1,20100101,0,2," & Mode)
+            If Mode = "m" Then
+                App.Click("開始")
+                App.Answer("Return")
+            End If
+            App.Answer("Return")
+            '無人実行では確認なしにもう一度実行してメッセージを出す
+            App.Click("開始")
+            App.Answer(If(Mode = "a", "Return", "n"))
+            Assert.Equal("/tmp/ufiling-missing,txt,1,20100101,0,2,m", App.SaveSettings())
+        End Using
+    End Sub
+
+End Class
