@@ -52,18 +52,14 @@ Public Class MaintenanceTests
 
     '削除で、日付の種類と比較の方法を確かめる。日付はその日の 23:59:59 として読まれる
     <Theory>
-    <InlineData("1,20100105,0", "c.txt d.txt")>
-    <InlineData("1,20100105,1", "a.txt")>
-    <InlineData("0,20291231,0", "")>
+    <InlineData("1,20100105,0", "b.jpg c.txt d.txt e.jpg f.txt")>
+    <InlineData("1,20100105,1", "a.txt b.jpg e.jpg")>
+    <InlineData("0,20291231,0", "b.jpg e.jpg")>
     Public Sub DeleteKeepsFilesOutsideTheChosenDay(ByVal DateFields As String, ByVal Kept As String)
-        Dim Folder = UFilingProcess.NewFolder()
-        UFilingProcess.MakeFile(Folder, "a.txt", #1/5/2010 3:00:00 PM#)
-        UFilingProcess.MakeFile(Folder, "b.jpg", #1/5/2010 3:00:00 PM#)
-        UFilingProcess.MakeFile(Folder, "c.txt", #1/6/2010 12:30:00 AM#)
+        Dim Folder = SampleFolder()
         '更新日は 2099 年、作成日は今日
-        UFilingProcess.MakeFile(Folder, "d.txt", #1/1/2099#)
-        Dim Expected = ("b.jpg " & Kept).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-        Assert.Equal(Expected.OrderBy(Function(f) f, StringComparer.Ordinal), RunUnattended(Folder, "txt," & DateFields & ",0"))
+        UFilingProcess.MakeFile(Folder, "f.txt", #1/1/2099#)
+        Assert.Equal(Kept.Split(" "c), RunUnattended(Folder, "txt," & DateFields & ",0"))
     End Sub
 
     <Theory>
