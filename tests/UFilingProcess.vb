@@ -71,14 +71,13 @@ Public Class UFilingProcess
     End Function
 
     Public Function WaitWindow(ByVal Name As String, Optional ByVal Seconds As Integer = 30) As String
-        Dim Watch = Stopwatch.StartNew()
-        Do
-            Dim Found = Windows().FirstOrDefault(Function(p) p(1) = Name)
-            If Found IsNot Nothing Then Return Found(0)
-            If Proc.HasExited Then Throw New Exception("U_Filing ended while waiting for " & Name)
-            If Watch.Elapsed.TotalSeconds > Seconds Then Throw New TimeoutException(Name & " did not appear")
-            Threading.Thread.Sleep(200)
-        Loop
+        Dim Found As String() = Nothing
+        If Not WaitUntil(Function()
+                             Found = Windows().FirstOrDefault(Function(p) p(1) = Name)
+                             Return Found IsNot Nothing OrElse Proc.HasExited
+                         End Function, Seconds) Then Throw New TimeoutException(Name & " did not appear")
+        If Found Is Nothing Then Throw New Exception("U_Filing ended while waiting for " & Name)
+        Return Found(0)
     End Function
 
     'メッセージボックスにキー(Return = OK/はい, n = いいえ)で答え、閉じるまで待つ。
