@@ -88,10 +88,10 @@ Public Class Form1
             If parameta(3).ToLower = "now" Then
                 DateTimePicker1.Value = Now
             Else
-                ' The command line date is yyyyMMdd and is read as the end of that day. For
-                ' example, 20100101 formats to "2010/01/01 23:59:59", so an "on or before" run
-                ' includes the whole day.
-                DateTimePicker1.Value = DateTime.Parse(Format(CInt(parameta(3)), "0000/00/00 23:59:59"))
+                ' The command line date is yyyyMMdd and is read as the end of that day, or as its
+                ' start for an "on or after" run, so either run includes the whole day. For
+                ' example, 20100101 formats to "2010/01/01 23:59:59" or "2010/01/01".
+                DateTimePicker1.Value = DateTime.Parse(Format(CInt(parameta(3)), IIf(CInt(parameta(4)) = 1, "0000/00/00", "0000/00/00 23:59:59")))
             End If
             '指定日付との比較方法
             ComboBox2.SelectedIndex = CInt(parameta(4))
@@ -135,10 +135,17 @@ Public Class Form1
             End If
         End If
 
-        ' Application.DoEvents lets clicks through during the run, so the buttons stay disabled
-        ' until every exit path turns them back on.
+        ' Application.DoEvents lets clicks and typing through during the run, so the buttons, the
+        ' folder and the settings read for each file stay disabled until every exit path turns
+        ' them back on.
         Button2.Enabled = False
         Button3.Enabled = False
+        TextBox1.Enabled = False
+        PictureBox4.Enabled = False
+        ComboBox1.Enabled = False
+        ComboBox2.Enabled = False
+        ComboBox3.Enabled = False
+        DateTimePicker1.Enabled = False
 
         If System.IO.Directory.Exists(TextBox1.Text) = False Then
             StrMsg = ""
@@ -158,13 +165,13 @@ Public Class Form1
         Dim P_File As Object
 
         Dim P_Extension As String
-        ' An empty extension becomes "*.*". GetExtension keeps the leading dot, so ".jpg" Like
-        ' "*.jpg" matches.
-        P_Extension = "*." & IIf(TextBox2.Text = "", "*", TextBox2.Text)
+        ' An empty extension becomes "*", which also matches files with no extension. GetExtension
+        ' keeps the leading dot, so ".jpg" Like "*.jpg" matches.
+        P_Extension = IIf(TextBox2.Text = "", "*", "*." & TextBox2.Text)
 
         Dim FilesCount As Integer
         'フォルダ内のファイル数を数える
-        FilesCount = Module1.FilesCount(TextBox1.Text, "*.*") + 1
+        FilesCount = Module1.FilesCount(TextBox1.Text, "*") + 1
 
         Dim TargetFileCount As Integer
         TargetFileCount = 0
@@ -238,6 +245,12 @@ NotFileMaint:
 
         Button2.Enabled = True
         Button3.Enabled = True
+        TextBox1.Enabled = True
+        PictureBox4.Enabled = True
+        ComboBox1.Enabled = True
+        ComboBox2.Enabled = True
+        ComboBox3.Enabled = True
+        DateTimePicker1.Enabled = True
 
         ' After an unattended run that succeeds, the process exits without a prompt. On error, the
         ' message box is shown and the form stays open.
@@ -258,12 +271,24 @@ ErrRtn:
         MsgBox(StrMsg, MsgBoxStyle.Exclamation, "U_Filing　ファイル管理システム")
         Button2.Enabled = True
         Button3.Enabled = True
+        TextBox1.Enabled = True
+        PictureBox4.Enabled = True
+        ComboBox1.Enabled = True
+        ComboBox2.Enabled = True
+        ComboBox3.Enabled = True
+        DateTimePicker1.Enabled = True
         Exit Sub
 
 ErrRtn2:
         MsgBox(StrMsg, MsgBoxStyle.Exclamation, "U_Filing　ファイル管理システム")
         Button2.Enabled = True
         Button3.Enabled = True
+        TextBox1.Enabled = True
+        PictureBox4.Enabled = True
+        ComboBox1.Enabled = True
+        ComboBox2.Enabled = True
+        ComboBox3.Enabled = True
+        DateTimePicker1.Enabled = True
         Exit Sub
     End Sub
 
@@ -372,8 +397,8 @@ ErrRtn:
         lnk.targetpath = System.Reflection.Assembly.GetExecutingAssembly.Location
 
         ' These fields follow the order Form1_Load reads. Only the date is kept, so the time of
-        ' day is lost and reloads as 23:59:59. The last field is "m", so the shortcut opens for a
-        ' manual run until it is edited to "a".
+        ' day is lost and reloads as 23:59:59, or 00:00:00 for "on or after". The last field is
+        ' "m", so the shortcut opens for a manual run until it is edited to "a".
         lnk.Arguments = TextBox1.Text & "," & TextBox2.Text & "," & CStr(ComboBox1.SelectedIndex) & "," & _
                   Format(DateTimePicker1.Value, "yyyyMMdd") & "," & CStr(ComboBox2.SelectedIndex) & "," & CStr(ComboBox3.SelectedIndex) & "," & "m"
 

@@ -42,6 +42,25 @@ Public Class MaintenanceTests
         End Using
     End Sub
 
+    '実行中に対象フォルダを打ち替えても、開始したときのフォルダだけを処理する
+    <Fact>
+    Public Sub FolderTypedDuringTheRunIsLeftAlone()
+        Dim Folder = UFilingProcess.NewFolder()
+        Dim Other = UFilingProcess.NewFolder()
+        For i = 1 To 250
+            UFilingProcess.MakeFile(Folder, "f" & i & ".txt", #1/5/2010#)
+            UFilingProcess.MakeFile(Other, "f" & i & ".txt", #1/5/2010#)
+        Next
+        Using App As New UFilingProcess(Folder & ",txt,1,20100105,0,0,m")
+            App.Click("開始")
+            App.Answer("Return")
+            App.ClickDesigned(200, 80)
+            App.TypeText(Other)
+            Assert.True(UFilingProcess.WaitUntil(Function() UFilingProcess.Listing(Folder).Length = 0), "the started folder was not emptied")
+            Assert.Equal(250, UFilingProcess.Listing(Other).Length)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EmptyExtensionTakesEveryFileIntoExtensionFolders()
         Dim Folder = SampleFolder()
@@ -50,10 +69,10 @@ Public Class MaintenanceTests
                      RunUnattended(Folder, ",1,20100228,0,3"))
     End Sub
 
-    '削除で、日付の種類と比較の方法を確かめる。日付はその日の 23:59:59 として読まれる
+    '削除で、日付の種類と比較の方法を確かめる。日付は以前ならその日の 23:59:59、以降ならその日の 0:00 として読まれる
     <Theory>
     <InlineData("1,20100105,0", "b.jpg c.txt d.txt e.jpg f.txt")>
-    <InlineData("1,20100105,1", "a.txt b.jpg e.jpg")>
+    <InlineData("1,20100105,1", "b.jpg e.jpg")>
     <InlineData("0,20291231,0", "b.jpg e.jpg")>
     Public Sub DeleteKeepsFilesOutsideTheChosenDay(ByVal DateFields As String, ByVal Kept As String)
         Dim Folder = SampleFolder()

@@ -116,6 +116,11 @@ Public Class UFilingProcess
         Click(MainTitle, CInt(X * CInt(Size(0)) / 89), CInt(Y * CInt(Size(1)) / 57))
     End Sub
 
+    'フォーカスのある入力欄の中身を打ち込んだ文字で置き換える
+    Public Sub TypeText(ByVal Text As String)
+        Run("xdotool", "key ctrl+a type " & Text)
+    End Sub
+
     '設定保存を押し、メッセージに答えて、ショートカットの引数を返す
     Public Function SaveSettings() As String
         WaitWindow(MainTitle)
