@@ -140,12 +140,7 @@ Public Class Form1
         ' them back on.
         Button2.Enabled = False
         Button3.Enabled = False
-        TextBox1.Enabled = False
-        PictureBox4.Enabled = False
-        ComboBox1.Enabled = False
-        ComboBox2.Enabled = False
-        ComboBox3.Enabled = False
-        DateTimePicker1.Enabled = False
+        SetSettingsEnabled(False)
 
         If System.IO.Directory.Exists(TextBox1.Text) = False Then
             StrMsg = ""
@@ -245,12 +240,7 @@ NotFileMaint:
 
         Button2.Enabled = True
         Button3.Enabled = True
-        TextBox1.Enabled = True
-        PictureBox4.Enabled = True
-        ComboBox1.Enabled = True
-        ComboBox2.Enabled = True
-        ComboBox3.Enabled = True
-        DateTimePicker1.Enabled = True
+        SetSettingsEnabled(True)
 
         ' After an unattended run that succeeds, the process exits without a prompt. On error, the
         ' message box is shown and the form stays open.
@@ -271,25 +261,27 @@ ErrRtn:
         MsgBox(StrMsg, MsgBoxStyle.Exclamation, "U_Filing　ファイル管理システム")
         Button2.Enabled = True
         Button3.Enabled = True
-        TextBox1.Enabled = True
-        PictureBox4.Enabled = True
-        ComboBox1.Enabled = True
-        ComboBox2.Enabled = True
-        ComboBox3.Enabled = True
-        DateTimePicker1.Enabled = True
+        SetSettingsEnabled(True)
         Exit Sub
 
 ErrRtn2:
         MsgBox(StrMsg, MsgBoxStyle.Exclamation, "U_Filing　ファイル管理システム")
         Button2.Enabled = True
         Button3.Enabled = True
-        TextBox1.Enabled = True
-        PictureBox4.Enabled = True
-        ComboBox1.Enabled = True
-        ComboBox2.Enabled = True
-        ComboBox3.Enabled = True
-        DateTimePicker1.Enabled = True
+        SetSettingsEnabled(True)
         Exit Sub
+    End Sub
+
+    ''' <summary>
+    ''' 処理中に読む対象フォルダと設定の入力可否
+    ''' </summary>
+    Private Sub SetSettingsEnabled(ByVal Enabled As Boolean)
+        TextBox1.Enabled = Enabled
+        PictureBox4.Enabled = Enabled
+        ComboBox1.Enabled = Enabled
+        ComboBox2.Enabled = Enabled
+        ComboBox3.Enabled = Enabled
+        DateTimePicker1.Enabled = Enabled
     End Sub
 
     Private Sub PictureBox4_Click(sender As Object, e As EventArgs) Handles PictureBox4.Click
