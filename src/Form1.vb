@@ -59,7 +59,7 @@ Public Class Form1
         AutoRun = False
         ' Mono では幅 0 の Label1 のせいで Button3 が PictureBox1 の下に隠れるため、前面に出す。
         Button3.BringToFront()
-        Me.Text = "U_Filing　ファイル管理システム Ver:101110"
+        Me.Text = AppTitle & " Ver:101110"
 
         If Command() = "" Then
             StrMsg = ""
@@ -67,7 +67,7 @@ Public Class Form1
             StrMsg = StrMsg & vbCrLf
             StrMsg = StrMsg & "デフォルト設定で起動します..." & vbCrLf
             StrMsg = StrMsg & vbCrLf
-            MsgBox(StrMsg, vbInformation, "U_Filing　ファイル管理システム")
+            MsgBox(StrMsg, vbInformation, AppTitle)
             Exit Sub
         End If
 
@@ -111,7 +111,7 @@ Public Class Form1
             StrMsg = StrMsg & vbCrLf
             StrMsg = StrMsg & "デフォルト設定で起動します..." & vbCrLf
             StrMsg = StrMsg & vbCrLf
-            MsgBox(StrMsg, vbInformation, "U_Filing　ファイル管理システム")
+            MsgBox(StrMsg, vbInformation, AppTitle)
             Exit Sub
         End If
 
@@ -130,7 +130,7 @@ Public Class Form1
         On Error GoTo ErrRtn
 
         If AutoRun = False Then
-            If MsgBox("処理を開始しますよろしいですか？", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "U_Filing　ファイル管理システム") = MsgBoxResult.No Then
+            If MsgBox("処理を開始しますよろしいですか？", MsgBoxStyle.Information + MsgBoxStyle.YesNo, AppTitle) = MsgBoxResult.No Then
                 Exit Sub
             End If
         End If
@@ -258,14 +258,14 @@ ErrRtn:
         StrMsg = StrMsg & vbCrLf
         StrMsg = StrMsg & "Err.Description:" & Err.Description.ToString & vbCrLf
         StrMsg = StrMsg & vbCrLf
-        MsgBox(StrMsg, MsgBoxStyle.Exclamation, "U_Filing　ファイル管理システム")
+        MsgBox(StrMsg, MsgBoxStyle.Exclamation, AppTitle)
         Button2.Enabled = True
         Button3.Enabled = True
         SetSettingsEnabled(True)
         Exit Sub
 
 ErrRtn2:
-        MsgBox(StrMsg, MsgBoxStyle.Exclamation, "U_Filing　ファイル管理システム")
+        MsgBox(StrMsg, MsgBoxStyle.Exclamation, AppTitle)
         Button2.Enabled = True
         Button3.Enabled = True
         SetSettingsEnabled(True)
@@ -412,7 +412,7 @@ ErrRtn:
         StrMsg = StrMsg & "詳しくはReadmeをお読みください..." & vbCrLf
         StrMsg = StrMsg & vbCrLf
 
-        MsgBox(StrMsg, vbInformation, "U_Filing　ファイル管理システム")
+        MsgBox(StrMsg, vbInformation, AppTitle)
 
         Exit Sub
 
@@ -423,7 +423,7 @@ ErrRtn:
         StrMsg = StrMsg & "ReadMeを読み手動でショートカットを作成してください" & vbCrLf
         StrMsg = StrMsg & vbCrLf
         StrMsg = StrMsg & CStr(Err.Number) & Err.Description
-        MsgBox(StrMsg, MsgBoxStyle.Exclamation, "U_Filing　ファイル管理システム")
+        MsgBox(StrMsg, MsgBoxStyle.Exclamation, AppTitle)
         Exit Sub
 
     End Sub
