@@ -186,7 +186,7 @@ Public Class Form1
         Dim FileName As String
         FileName = ""
 
-        Dim LastWriteTime As Date
+        Dim FileDate As Date
 
         For Each P_File In P_Folder.Files
 
@@ -197,18 +197,18 @@ Public Class Form1
                 Select Case ComboBox1.SelectedIndex
                     Case 0  '作成日
                         'ファイル作成日
-                        LastWriteTime = System.IO.File.GetCreationTime(FileName)
+                        FileDate = System.IO.File.GetCreationTime(FileName)
                     Case 1  '更新日
                         'ファイル更新日
-                        LastWriteTime = System.IO.File.GetLastWriteTime(FileName)
+                        FileDate = System.IO.File.GetLastWriteTime(FileName)
                 End Select
 
                 '指定日付との比較方法
                 Select Case ComboBox2.SelectedIndex
                     Case 0  '以前
-                        If Not LastWriteTime <= DateTimePicker1.Value Then GoTo NotFileMaint
+                        If Not FileDate <= DateTimePicker1.Value Then GoTo NotFileMaint
                     Case 1  '以降
-                        If Not LastWriteTime >= DateTimePicker1.Value Then GoTo NotFileMaint
+                        If Not FileDate >= DateTimePicker1.Value Then GoTo NotFileMaint
                     ' Any other comparison index skips the file.
                     Case Else
                         GoTo NotFileMaint
@@ -216,7 +216,7 @@ Public Class Form1
 
                 ' The result is True when the delete or move failed. It is not checked here, so
                 ' one failing file does not stop the loop.
-                Call FunFileMaint(FileName, ComboBox3.SelectedIndex, LastWriteTime)
+                Call FunFileMaint(FileName, ComboBox3.SelectedIndex, FileDate)
 
             End If
 NotFileMaint:
