@@ -32,18 +32,18 @@ Public Class Form1
         If addedFont Is Nothing Then
             Exit Sub
         Else
-            GetAllControls(Me)
+            SetAllControlsFont(Me)
         End If
 
     End Sub
     ''' <summary>
     ''' Each descendant control keeps its font size and unit, but its style is set to regular.
     ''' </summary>
-    Private Sub GetAllControls(ByVal control As System.Windows.Forms.Control)
+    Private Sub SetAllControlsFont(ByVal control As System.Windows.Forms.Control)
         If control.HasChildren Then
             For Each childControl As System.Windows.Forms.Control In control.Controls
 
-                GetAllControls(childControl)
+                SetAllControlsFont(childControl)
                 displayFont = New Font(addedFont, childControl.Font.Size, FontStyle.Regular, childControl.Font.Unit)
                 'Font変更
                 childControl.Font = displayFont
